@@ -19,7 +19,7 @@ Namespace Regedit
 		''' 应用程序的主入口点。
 		''' </summary>
 		<STAThread()>
-		Private Shared Sub Main()
+		Public Shared Sub Main()
 			Application.Run(New Form1)
 
 		End Sub

@@ -127,7 +127,7 @@ Namespace WFClass
         Public Function Encrypt(ByVal str As String) As String
             Dim strs As String() = str.Split(":"c)
 
-            Dim rnd As New System.Random(CType(System.DateTime.Now.Ticks, Integer))
+            Dim rnd As New System.Random(CType(System.DateTime.Now.Ticks Mod Integer.MaxValue, Integer))
 
             Dim i As Integer
 

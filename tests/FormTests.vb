@@ -1,8 +1,12 @@
 Public Class FormTests
-    Private Const Key As String = "!@#$%^&*()_+|~QWERTY?<>"":}"
+    Friend Const Key As String = "!@#$%^&*()_+|~QWERTY?<>"":}"
 
     Private Shared Function Control(ByVal form As Form, ByVal name As String) As Control
         Return form.Controls(name)
+    End Function
+
+    Private Shared Function Boxes(ByVal form As Form) As String()
+        Return {Control(form, "textBox1").Text, Control(form, "textBox4").Text, Control(form, "textBox5").Text}
     End Function
 
     <Fact>
@@ -21,7 +25,7 @@ Public Class FormTests
         Using form As New Regedit.Form1()
             form.Show()
             DirectCast(Control(form, "button2"), Button).PerformClick()
-            Dim parts As String() = {Control(form, "textBox1").Text, Control(form, "textBox4").Text, Control(form, "textBox5").Text}
+            Dim parts As String() = Boxes(form)
             Assert.Equal({12, 9, 17}, parts.Select(Function(p) p.Length))
             Assert.Matches("^[0-9A-F]+$", String.Concat(parts))
             Dim reg As New WFClass.Regedit()
@@ -48,8 +52,7 @@ Public Class FormTests
                 DirectCast(Control(form, "button6"), Button).PerformClick()
             End Using
             Assert.True(closed)
-            Dim expected As String = Control(form, "textBox1").Text & "-" & Control(form, "textBox4").Text & "-" & Control(form, "textBox5").Text
-            Assert.Equal(expected, IO.File.ReadAllText(path))
+            Assert.Equal(String.Join("-", Boxes(form)), IO.File.ReadAllText(path))
             IO.File.Delete(path)
         End Using
     End Sub

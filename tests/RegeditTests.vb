@@ -40,7 +40,7 @@ Public Class RegeditTests
 
     <Fact>
     Public Sub DecodeUndoesEncodeIncludingWrappedBytes()
-        Dim key As String = "!@#$%^&*()_+|~QWERTY?<>"":}"
+        Dim key As String = FormTests.Key
         Dim text As String = "3E51C40B53A2~~~~~~~~~~~~~~~~"
         Dim encoded As String = reg.Encode(text, key)
         Assert.Matches("^[0-9A-F]{58}$", encoded)

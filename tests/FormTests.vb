@@ -40,7 +40,6 @@ Public Class FormTests
         IO.File.Delete(path)
         Using form As New Regedit.Form1()
             form.Show()
-            DirectCast(Control(form, "button2"), Button).PerformClick()
             Dim closed As Boolean = False
             Using closer As New Timer() With {.Interval = 500}
                 AddHandler closer.Tick, Sub()
@@ -49,6 +48,10 @@ Public Class FormTests
                                             Next
                                         End Sub
                 closer.Start()
+                ' Empty boxes export nothing.
+                DirectCast(Control(form, "button6"), Button).PerformClick()
+                Assert.False(IO.File.Exists(path))
+                DirectCast(Control(form, "button2"), Button).PerformClick()
                 DirectCast(Control(form, "button6"), Button).PerformClick()
             End Using
             Assert.True(closed)

@@ -70,7 +70,7 @@ Namespace Regedit
 				File.Delete(fileSaveLoc)
 			End If
 
-			If str = "" Then
+			If str = "--" Then
 				Exit Sub
 			End If
 			Using fs As FileStream = File.Create(fileSaveLoc, 1024)

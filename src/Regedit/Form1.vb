@@ -63,7 +63,7 @@ Namespace Regedit
 		End Sub
 
 		Private Sub button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-			Dim fileSaveLoc As String = Application.StartupPath.ToString()
+			Dim fileSaveLoc As String = Application.StartupPath
 			fileSaveLoc = fileSaveLoc & "\SerialNumber.txt"
 			Dim str As String = textBox1.Text + "-" + textBox4.Text + "-" + textBox5.Text
 			If File.Exists(fileSaveLoc) = True Then
@@ -77,7 +77,7 @@ Namespace Regedit
 
 				' GetBytes never emits the byte order mark, so the file holds only the dashed
 				' code.
-				Dim info As Byte() = New UTF8Encoding(True).GetBytes((str))
+				Dim info As Byte() = New UTF8Encoding(True).GetBytes(str)
 
 				' Add some information to the file. 
 				fs.Write(info, 0, info.Length)

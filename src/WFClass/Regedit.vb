@@ -71,9 +71,7 @@ Namespace WFClass
 
                 cs.FlushFinalBlock()
 
-                Dim textEncoding As System.Text.Encoding = System.Text.Encoding.UTF8
-
-                result = textEncoding.GetString(ms.ToArray())
+                result = System.Text.Encoding.UTF8.GetString(ms.ToArray())
 
             Catch
 
@@ -139,7 +137,7 @@ Namespace WFClass
             For i = strs.Length - 1 To 0 Step -1
                 ' tmp stays between 0 and 8, so it is a single digit that DeEncrypt reads back as
                 ' AscW minus 48. For example, group "0A" with tmp 3 gives "33B".
-                Dim tmp As Integer = rnd.[Next](9)
+                Dim tmp As Integer = rnd.Next(9)
                 Dim j As Byte = CByte(AscW(strs(i)(0)))
 
                 Dim ch1 As Char = ChrW(CInt(j) Xor tmp)
@@ -162,8 +160,6 @@ Namespace WFClass
         Public Function DeEncrypt(ByVal str As String) As String
             Dim sub_str As String
 
-            Dim len As Integer
-
             Dim i As Integer
             Dim strs As String() = New String(5) {}
 
@@ -181,8 +177,7 @@ Namespace WFClass
 
                 Dim ch2 As Char = ChrW(CInt(s) Xor tmp)
 
-                Dim tmp_str As String = New String(ch1, 1)
-                strs(i) = String.Concat(tmp_str, ch2)
+                strs(i) = String.Concat(ch1, ch2)
             Next
 
             ' recovery string
@@ -339,15 +334,15 @@ Namespace WFClass
             Dim rn As New Random()
             ' The seed is 0 to 254 and is written first as two hex digits so Decode can start the
             ' chain.
-            j = rn.[Next](255)
+            j = rn.Next(255)
 
 
             Dim ssb As StringBuilder = Nothing
 
             If j <= 15 Then
-                ssb = New StringBuilder(("0" & Convert.ToString(j, 16)).ToString())
+                ssb = New StringBuilder("0" & Convert.ToString(j, 16))
             Else
-                ssb = New StringBuilder((Convert.ToString(j, 16)).ToString())
+                ssb = New StringBuilder(Convert.ToString(j, 16))
             End If
 
             j = Convert.ToInt32(ssb.ToString(), 16)
@@ -364,9 +359,9 @@ Namespace WFClass
                 End If
                 ' Zero-padding keeps every byte at two digits, which Decode relies on.
                 If j <= 15 Then
-                    ssb.Append(("0" & Convert.ToString(j, 16)).ToString())
+                    ssb.Append("0" & Convert.ToString(j, 16))
                 Else
-                    ssb.Append((Convert.ToString(j, 16)).ToString())
+                    ssb.Append(Convert.ToString(j, 16))
                 End If
             Next
 

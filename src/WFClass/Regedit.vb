@@ -129,25 +129,25 @@ Namespace WFClass
 
             Dim i As Integer
 
-            Dim caption As String
+            Dim encGroup As String
 
             Dim encStr As String = ""
 
 
             For i = strs.Length - 1 To 0 Step -1
-                ' tmp stays between 0 and 8, so it is a single digit that DeEncrypt reads back as
-                ' AscW minus 48. For example, group "0A" with tmp 3 gives "33B".
-                Dim tmp As Integer = rnd.Next(9)
-                Dim j As Byte = CByte(AscW(strs(i)(0)))
+                ' mask stays between 0 and 8, so it is a single digit that DeEncrypt reads back as
+                ' AscW minus 48. For example, group "0A" with mask 3 gives "33B".
+                Dim mask As Integer = rnd.Next(9)
+                Dim code1 As Byte = CByte(AscW(strs(i)(0)))
 
-                Dim ch1 As Char = ChrW(CInt(j) Xor tmp)
+                Dim ch1 As Char = ChrW(code1 Xor mask)
 
-                Dim k As Byte = CByte(AscW(strs(i)(1)))
+                Dim code2 As Byte = CByte(AscW(strs(i)(1)))
 
-                Dim ch2 As Char = ChrW(CInt(k) Xor tmp)
+                Dim ch2 As Char = ChrW(code2 Xor mask)
 
-                caption = String.Concat(ch1, tmp.ToString(), ch2)
-                encStr += caption
+                encGroup = String.Concat(ch1, mask.ToString(), ch2)
+                encStr += encGroup
             Next
 
 
@@ -168,14 +168,14 @@ Namespace WFClass
             ' obtain splitted substrings
             For i = 0 To 5
                 sub_str = str.Substring(i * 3, 3)
-                Dim tmp As Integer = AscW(sub_str(1)) - 48
-                Dim dhar As Byte = CByte(AscW(sub_str(0)))
+                Dim mask As Integer = AscW(sub_str(1)) - 48
+                Dim code1 As Byte = CByte(AscW(sub_str(0)))
 
-                Dim ch1 As Char = ChrW(CInt(dhar) Xor tmp)
+                Dim ch1 As Char = ChrW(code1 Xor mask)
 
-                Dim s As Byte = CByte(AscW(sub_str(2)))
+                Dim code2 As Byte = CByte(AscW(sub_str(2)))
 
-                Dim ch2 As Char = ChrW(CInt(s) Xor tmp)
+                Dim ch2 As Char = ChrW(code2 Xor mask)
 
                 strs(i) = String.Concat(ch1, ch2)
             Next
